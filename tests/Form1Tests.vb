@@ -80,10 +80,14 @@ Public Class Form1Tests
         CType(Ctl("RadioButton" & N), RadioButton).Checked = True
     End Sub
 
+    ' Raises the control's event through its protected On method, as the desktop does.
+    Private Sub Raise(Target As String, Handler As String, Args As EventArgs)
+        GetType(Control).GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(Target), {Args})
+    End Sub
+
     ' Drops the paths onto the control as the desktop hands them in.
     Private Sub Drop(Target As String, ParamArray Paths() As String)
-        Dim Args As New DragEventArgs(New DataObject(DataFormats.FileDrop, Paths), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
-        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(Target), {Args})
+        Raise(Target, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, Paths), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
     End Sub
 
     Private Function MakeFile(Name As String) As String
@@ -102,5 +106,129 @@ Public Class Form1Tests
         Assert.Equal("Defalt", Ctl("ComboBox1").Text)
         Assert.Empty(Names())
         Assert.All(Slots(), Sub(S) Assert.Equal("", S))
+    End Sub
+
+    <Fact>
+    Public Sub ListByHandAddsChangesAndRemovesNames()
+        Add("山田", "佐藤", "  ", "鈴木", "田中")
+        Assert.Equal({"山田", "佐藤", "鈴木", "田中"}, Names())
+        List.Items(1).Selected = True
+        Menu("ListView1", "変更", "高橋")
+        Assert.Equal({"山田", "高橋", "鈴木", "田中"}, Names())
+        List.Items(0).Selected = True
+        List.Items(2).Selected = True
+        Menu("ListView1", "削除")
+        Assert.Equal({"田中"}, Names())
+    End Sub
+
+    <Fact>
+    Public Sub PasteMakesANameOfEachCell()
+        Clipboard.SetText("A" & vbTab & "B" & vbCrLf & "C" & vbCrLf)
+        Menu("ListView1", "貼り付け")
+        Assert.Equal({"A", "B", "C"}, Names())
+    End Sub
+
+    <Fact>
+    Public Sub FilesDroppedOnTheListAddTheirNames()
+        Drop("ListView1", MakeFile("写真.jpg"), MakeFile("memo.txt"))
+        Assert.Equal({"写真", "memo"}, Names())
+    End Sub
+
+    <Fact>
+    Public Sub SelectingANameFillsTheSlotsFromIt()
+        Add("0", "1", "2", "3", "4", "5", "6", "7", "8", "9")
+        List.Items(1).Selected = True
+        Assert.Equal({"1", "2", "3", "4", "5", "6", "7", "8"}, Slots())
+        List.Items(1).Selected = False
+        List.Items(7).Selected = True
+        Assert.Equal({"7", "8", "9", "", "", "", "", ""}, Slots())
+    End Sub
+
+    <Fact>
+    Public Sub SlotDropRenamesFilesAndFoldersToItsName()
+        Add("新")
+        List.Items(0).Selected = True
+        Mode(1)
+        Dim Folder As String = IO.Path.Combine(Work, "dir")
+        IO.Directory.CreateDirectory(Folder)
+        Drop("Label1", MakeFile("a.txt"), Folder, MakeFile("b.txt"))
+        Assert.Equal({"b.txt", "新", "新.txt"}, Here())
+        Assert.Equal("a.txt", IO.File.ReadAllText(IO.Path.Combine(Work, "新.txt")))
+        Assert.Equal("1 個のファイルのリネームに失敗しました。", Said)
+    End Sub
+
+    <Fact>
+    Public Sub NumberedModesMoveOnToTheNextNumberOnAClash()
+        Add("X")
+        List.Items(0).Selected = True
+        Mode(2)
+        MakeFile("X①.txt")
+        Drop("Label1", MakeFile("a.txt"), MakeFile("b.txt"))
+        Mode(3)
+        Drop("Label1", MakeFile("c.txt"), MakeFile("d.txt"))
+        Assert.Equal({"X(1).txt", "X(2).txt", "X①.txt", "X②.txt", "X③.txt"}, Here())
+        Assert.Equal("X①.txt", IO.File.ReadAllText(IO.Path.Combine(Work, "X①.txt")))
+        Assert.Equal("b.txt", IO.File.ReadAllText(IO.Path.Combine(Work, "X③.txt")))
+        Assert.Equal("d.txt", IO.File.ReadAllText(IO.Path.Combine(Work, "X(2).txt")))
+        Assert.Null(Said)
+    End Sub
+
+    <Fact>
+    Public Sub RandomDropRenamesEachFileToANameOfTheList()
+        Mode(3)
+        Drop("Label9", MakeFile("a.txt"), MakeFile("b.txt"))
+        Assert.Equal("2 個のファイルのリネームに失敗しました。", Said)
+        Assert.Equal({"a.txt", "b.txt"}, Here())
+        Add("P", "Q")
+        Drop("Label9", IO.Path.Combine(Work, "a.txt"), IO.Path.Combine(Work, "b.txt"))
+        Assert.All(Here(), Sub(F) Assert.Matches("^[PQ]\(\d\)\.txt$", F))
+        Assert.Equal(2, Here().Length)
+    End Sub
+
+    <Fact>
+    Public Sub GroupsAreSavedAndLoadedByName()
+        Add("テスト", "B")
+        Mode(1)
+        Menu("ComboBox1", "新しいグループ", "仕事")
+        Dim Combo As ComboBox = Ctl("ComboBox1")
+        Assert.Equal("仕事", Combo.Text)
+        Assert.Empty(Names())
+        Assert.Equal({"Defalt", "仕事"}, Combo.Items.Cast(Of String).OrderBy(Function(N) N, StringComparer.Ordinal).ToArray())
+        Add("C")
+        Mode(2)
+        ' A choice in the combo box: the click saves this group, the new text loads the other.
+        Raise("ComboBox1", "OnClick", EventArgs.Empty)
+        Combo.SelectedItem = "Defalt"
+        Assert.Equal({"テスト", "B"}, Names())
+        Assert.True(CType(Ctl("RadioButton1"), RadioButton).Checked)
+        Combo.SelectedItem = "仕事"
+        Assert.Equal({"C"}, Names())
+        Assert.True(CType(Ctl("RadioButton2"), RadioButton).Checked)
+        Menu("ComboBox1", "削除")
+        Assert.False(IO.File.Exists(IO.Path.Combine(Dpath, "仕事")))
+        Assert.Equal("Defalt", Combo.Text)
+        Assert.Equal({"テスト", "B"}, Names())
+        Add("D")
+        Form.Close()
+        Start()
+        Assert.Equal({"テスト", "B", "D"}, Names())
+    End Sub
+
+    <Fact>
+    Public Sub EmptySlotsIgnoreDropsAndCircledMarksEndAfterNineteen()
+        Add("X")
+        List.Items(0).Selected = True
+        Dim Moto As String = MakeFile("a.txt")
+        Drop("Label2", Moto)
+        Assert.Equal({"a.txt"}, Here())
+        Assert.Null(Said)
+        Mode(2)
+        For Each Mark In "①②③④⑤⑥⑦⑧⑨⑩⑪⑫⑬⑭⑮⑯⑰⑱⑲"
+            MakeFile("X" & Mark & ".txt")
+        Next
+        Drop("Label1", Moto)
+        Assert.True(IO.File.Exists(Moto))
+        Assert.False(IO.File.Exists(IO.Path.Combine(Work, "X⑳.txt")))
+        Assert.Equal("1 個のファイルのリネームに失敗しました。", Said)
     End Sub
 End Class
