@@ -20,7 +20,7 @@ Public Class Form1
         End With
 
         ' Setting the text in GetList can already load data through TextChanged; the explicit call
-        ' covers the case where the text did not change.
+        ' covers the case where the text did not change or names no group file yet.
         GetList()
         LoadData()
     End Sub
@@ -121,7 +121,7 @@ Public Class Form1
                 Dim Sname As String
                 For lp As Integer = 0 To Aname.Length - 1
 
-                    Sname = Trim(System.IO.Path.GetFileNameWithoutExtension((Aname(lp))))
+                    Sname = Trim(System.IO.Path.GetFileName((Aname(lp))))
                     If Sname <> "" Then .Items.Add(Sname)
                 Next
 
@@ -220,7 +220,7 @@ Public Class Form1
             End With
             swWriter.Close()
         Catch ex As Exception
-
+            MsgBox(ComboBox1.Text & " の保存に失敗しました。" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "保存失敗")
         End Try
     End Sub
 
@@ -246,13 +246,15 @@ Public Class Form1
     End Sub
 
     Private Sub ComboBox1_Click(sender As Object, e As EventArgs) Handles ComboBox1.Click
-        ' Saves the current group before a dropdown choice changes the text and TextChanged loads
-        ' another group.
+        ' Saves the current group before a dropdown choice changes the text and ComboBox1_TextChanged
+        ' loads another group.
         SaveData()
     End Sub
 
-    Private Sub ComboBox1_TextChanged(sender As Object, e As EventArgs) Handles ComboBox1.TextChanged
-        LoadData()
+    Private Sub ComboBox1_TextChanged(sender As Object, e As EventArgs) Handles ComboBox1.TextChanged, ComboBox1.SelectedIndexChanged
+        ' Only an existing group is loaded: a name being typed keeps the list and creates no file.
+        ' A choice in the list raises SelectedIndexChanged even where the text raises no TextChanged.
+        If System.IO.File.Exists(IO.Path.Combine(Application.StartupPath, "Data\" & ComboBox1.Text)) Then LoadData()
     End Sub
 
     Private Sub 削除ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles 削除ToolStripMenuItem1.Click
@@ -261,8 +263,9 @@ Public Class Form1
             Dim Fpath As String = IO.Path.Combine(Dpath, ComboBox1.Text)
 
             Kill(Fpath)
-            ' The group file is gone, so GetList falls back to "Defalt" and loads that group.
+            ' The group file is gone, so GetList falls back to "Defalt" and LoadData loads that group.
             GetList()
+            LoadData()
         Catch ex As Exception
 
         End Try

@@ -36,8 +36,8 @@ Public Class Form1Tests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Dialogs.Dispose()
         Form.Close()
+        Dialogs.Dispose()
         IO.Directory.Delete(Work, True)
         If IO.Directory.Exists(Dpath) Then IO.Directory.Delete(Dpath, True)
     End Sub
@@ -212,6 +212,37 @@ Public Class Form1Tests
         Form.Close()
         Start()
         Assert.Equal({"テスト", "B", "D"}, Names())
+        ' From a new group back to one chosen in the list, which is then deleted.
+        Menu("ComboBox1", "新しいグループ", "趣味")
+        Combo = Ctl("ComboBox1")
+        Combo.SelectedItem = "Defalt"
+        Assert.Equal({"テスト", "B", "D"}, Names())
+        Menu("ComboBox1", "削除")
+        Assert.Empty(Names())
+    End Sub
+
+    <Fact>
+    Public Sub TypedAndDottedGroupNamesAreKeptAndAFailedSaveIsShown()
+        Add("A")
+        Raise("ComboBox1", "OnClick", EventArgs.Empty)
+        Dim Combo As ComboBox = Ctl("ComboBox1")
+        ' Typed one character at a time, a new name loads nothing and creates no group file.
+        Combo.Text = "v"
+        Combo.Text = "v1.2"
+        Assert.Equal({"A"}, Names())
+        Assert.Equal({"Defalt"}, IO.Directory.GetFiles(Dpath).Select(Function(F) IO.Path.GetFileName(F)).ToArray())
+        Add("B")
+        Form.Close()
+        Start()
+        Combo = Ctl("ComboBox1")
+        Combo.SelectedItem = "v1.2"
+        Assert.Equal({"A", "B"}, Names())
+        ' A group file that can't be written is reported when the form closes.
+        IO.File.Delete(IO.Path.Combine(Dpath, "v1.2"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(Dpath, "v1.2"))
+        Form.Close()
+        Assert.StartsWith("v1.2 の保存に失敗しました。", Said)
+        Start()
     End Sub
 
     <Fact>
