@@ -525,8 +525,8 @@ Public Class Form1
                         Exit While
                     ElseIf RadioButton2.Checked Then
                         ' Numb starts at 1 and picks SMaru(Numb - 1), so with 20 marks the tries
-                        ' run ① to ⑲; reaching SMaru.Length counts as a failure.
-                        If Numb = SMaru.Length Then
+                        ' run ① to ⑳; passing SMaru.Length counts as a failure.
+                        If Numb > SMaru.Length Then
                             ErrCo += 1
                             Exit While
                         End If
@@ -668,7 +668,7 @@ Public Class Form1
                                 Continue For
                             End If
                         ElseIf RadioButton2.Checked Then
-                            If OutData = SMaru.Length Then
+                            If OutData > SMaru.Length Then
                                 Exit While
                             End If
                             Filsep = System.IO.Path.Combine(Folsep, Sfile(OutNumb) & SMaru(OutData - 1))

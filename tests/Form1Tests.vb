@@ -246,7 +246,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub EmptySlotsIgnoreDropsAndCircledMarksEndAfterNineteen()
+    Public Sub EmptySlotsIgnoreDropsAndCircledMarksEndAfterTwenty()
         Add("X")
         List.Items(0).Selected = True
         Dim Moto As String = MakeFile("a.txt")
@@ -254,12 +254,11 @@ Public Class Form1Tests
         Assert.Equal({"a.txt"}, Here())
         Assert.Null(Said)
         Mode(2)
-        For Each Mark In "①②③④⑤⑥⑦⑧⑨⑩⑪⑫⑬⑭⑮⑯⑰⑱⑲"
+        For Each Mark In "①②③④⑤⑥⑦⑧⑨⑩⑪⑫⑬⑭⑮⑯⑰⑱⑲⑳"
             MakeFile("X" & Mark & ".txt")
         Next
         Drop("Label1", Moto)
         Assert.True(IO.File.Exists(Moto))
-        Assert.False(IO.File.Exists(IO.Path.Combine(Work, "X⑳.txt")))
         Assert.Equal("1 個のファイルのリネームに失敗しました。", Said)
     End Sub
 End Class
