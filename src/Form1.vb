@@ -499,27 +499,26 @@ Public Class Form1
     ''' option, and reports the failure count once at the end.
     ''' </summary>
     Public Sub RenameMain(ByVal ToName As String)
-        Dim Filsep As String
+        Dim SExt As String
         Dim Folsep As String
         Dim Retry As Boolean
 
         Try
             Dim Numb As Long = 1
-            Dim SName As String = ToName
 
             Dim SMaru() As String = Maru.Split(",")
 
             ErrCo = 0
             For lp As Long = 0 To Sfile.Length - 1
 
-                Filsep = IO.Path.GetExtension(Sfile(lp))
+                SExt = IO.Path.GetExtension(Sfile(lp))
                 Folsep = IO.Path.GetDirectoryName(Sfile(lp))
                 Numb = 1
                 While True
                     If RadioButton1.Checked Then
                         ' With no numbering there is a single try; a clash counts as a failure.
                         Dim Epath As String = IO.Path.Combine(Folsep, ToName)
-                        If ReName(Sfile(lp), Epath, Filsep, Retry) = False Then
+                        If ReName(Sfile(lp), Epath, SExt, Retry) = False Then
                             ErrCo += 1
                         End If
                         Exit While
@@ -532,10 +531,10 @@ Public Class Form1
                         End If
                         Dim Epath As String = IO.Path.Combine(Folsep, ToName & SMaru(Numb - 1))
 
-                        If ReName(Sfile(lp), Epath, Filsep, Retry) = True Then Exit While
+                        If ReName(Sfile(lp), Epath, SExt, Retry) = True Then Exit While
                     Else
                         Dim Epath As String = IO.Path.Combine(Folsep, ToName & "(" & Numb & ")")
-                        If ReName(Sfile(lp), Epath, Filsep, Retry) = True Then Exit While
+                        If ReName(Sfile(lp), Epath, SExt, Retry) = True Then Exit While
                     End If
                     ' Only a thrown move ends the search early; a clash moves on to the next
                     ' number.
@@ -615,7 +614,7 @@ Public Class Form1
             Dim Numb As Integer
             Dim SName As String
             Dim SExt As String
-            Dim Filsep As String
+            Dim Epath As String
             Dim Folsep As String
             Dim MRand() As Boolean
             ' This local array shadows the field Sfile, so the field keeps whatever the last slot
@@ -659,8 +658,8 @@ Public Class Form1
                     While True
 
                         If RadioButton1.Checked Then
-                            Filsep = System.IO.Path.Combine(Folsep, Sfile(OutNumb))
-                            If ReName(SName, Filsep, SExt, Retry) = False Then
+                            Epath = System.IO.Path.Combine(Folsep, Sfile(OutNumb))
+                            If ReName(SName, Epath, SExt, Retry) = False Then
                                 Exit While
                             Else
                                 ' Success moves straight to the next dropped file; on failure the
@@ -671,11 +670,11 @@ Public Class Form1
                             If OutData > SMaru.Length Then
                                 Exit While
                             End If
-                            Filsep = System.IO.Path.Combine(Folsep, Sfile(OutNumb) & SMaru(OutData - 1))
+                            Epath = System.IO.Path.Combine(Folsep, Sfile(OutNumb) & SMaru(OutData - 1))
                         Else
-                            Filsep = System.IO.Path.Combine(Folsep, Sfile(OutNumb) & "(" & OutData & ")")
+                            Epath = System.IO.Path.Combine(Folsep, Sfile(OutNumb) & "(" & OutData & ")")
                         End If
-                        If ReName(SName, Filsep, SExt, Retry) = True Then Continue For
+                        If ReName(SName, Epath, SExt, Retry) = True Then Continue For
 
                         ' A thrown move drops this name and draws another; a clash tries the next
                         ' suffix.
