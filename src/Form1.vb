@@ -617,9 +617,7 @@ Public Class Form1
             Dim Epath As String
             Dim Folsep As String
             Dim MRand() As Boolean
-            ' This local array shadows the field Sfile, so the field keeps whatever the last slot
-            ' drop set.
-            Dim Sfile() As String
+            Dim SNames() As String
             Dim Retry As Boolean
 
             ErrCo = 0
@@ -627,9 +625,9 @@ Public Class Form1
                 ' With an empty list Pnt is -1, both arrays are empty, and every dropped file
                 ' counts as a failure at the first check.
                 Pnt = .Items.Count - 1
-                ReDim Sfile(Pnt)
-                For Lp As Integer = 0 To Sfile.Length - 1
-                    Sfile(Lp) = .Items(Lp).Text
+                ReDim SNames(Pnt)
+                For Lp As Integer = 0 To SNames.Length - 1
+                    SNames(Lp) = .Items(Lp).Text
                 Next
             End With
 
@@ -650,7 +648,7 @@ Public Class Form1
                     ' Draws list indexes at random without repeats. MRand marks the indexes
                     ' already tried for this file and Numb counts them, so a file fails only after
                     ' every list name has been tried.
-                    OutNumb = Rand.Next(0, Sfile.Length)
+                    OutNumb = Rand.Next(0, SNames.Length)
                     If MRand(OutNumb) = True Then Continue While
                     OutData = 1
                     MRand(OutNumb) = True
@@ -658,7 +656,7 @@ Public Class Form1
                     While True
 
                         If RadioButton1.Checked Then
-                            Epath = System.IO.Path.Combine(Folsep, Sfile(OutNumb))
+                            Epath = System.IO.Path.Combine(Folsep, SNames(OutNumb))
                             If ReName(SName, Epath, SExt, Retry) = False Then
                                 Exit While
                             Else
@@ -670,9 +668,9 @@ Public Class Form1
                             If OutData > SMaru.Length Then
                                 Exit While
                             End If
-                            Epath = System.IO.Path.Combine(Folsep, Sfile(OutNumb) & SMaru(OutData - 1))
+                            Epath = System.IO.Path.Combine(Folsep, SNames(OutNumb) & SMaru(OutData - 1))
                         Else
-                            Epath = System.IO.Path.Combine(Folsep, Sfile(OutNumb) & "(" & OutData & ")")
+                            Epath = System.IO.Path.Combine(Folsep, SNames(OutNumb) & "(" & OutData & ")")
                         End If
                         If ReName(SName, Epath, SExt, Retry) = True Then Continue For
 
