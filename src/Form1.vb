@@ -121,7 +121,7 @@ Public Class Form1
                 Dim Sname As String
                 For lp As Integer = 0 To Aname.Length - 1
 
-                    Sname = Trim(System.IO.Path.GetFileName((Aname(lp))))
+                    Sname = Trim(System.IO.Path.GetFileName(Aname(lp)))
                     If Sname <> "" Then .Items.Add(Sname)
                 Next
 
@@ -215,8 +215,7 @@ Public Class Form1
                 For lp As Integer = 0 To .Items.Count - 1
                     SAry(lp + 1) = .Items(lp).Text
                 Next lp
-                Dim SDat As String = Join(SAry, ",")
-                swWriter.Write(SDat)
+                swWriter.Write(Join(SAry, ","))
             End With
             swWriter.Close()
         Catch ex As Exception
